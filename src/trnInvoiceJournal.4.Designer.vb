@@ -1,0 +1,4 @@
+Partial Class trnInvoiceJournal
+    Inherits System.Windows.Forms.Form
+
+End Class
