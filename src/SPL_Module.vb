@@ -969,9 +969,9 @@ Module SPL_Module
             .Refresh()
         End With
     End Sub
-    Sub GetServiceTaxExempted(ByVal xProj As String)
+    Function GetServiceTaxExempted(ByVal xProj As String)
 
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Builds a new item code: the prefix "STA" for stamps or "NUM" for anything else, then xYear,

@@ -20,9 +20,9 @@ Partial Public Class trnInvoiceJournal
             Exit Sub
         End If
 
-        pSQLConnection = "Data Source=dbserver.example\SQLEXPRESS;Initial Catalog=D:\MyProjects2013\SellaTec\SellaTec\Database\Welbedex.mdf;Integrated Security=True"
-        pSQLConnectionCoin = "Data Source=dbserver.example\SQLEXPRESS;Initial Catalog=D:\MyProjects2013\SellaTec\SellaTec\Database\Welbedex.mdf;Integrated Security=True"
-        pSQLConnectionStamp = "Data Source=dbserver.example\SQLEXPRESS;Initial Catalog=D:\MyProjects2013\SellaTec\SellaTec\Database\Welbedex.mdf;Integrated Security=True"
+        pSQLConnection = ConfigurationManager.ConnectionStrings("Welbedex").ConnectionString
+        pSQLConnectionCoin = pSQLConnection
+        pSQLConnectionStamp = pSQLConnection
         pCurrencyCode = "INR"
         pCurrencyName = "Indian Rupees"
         pSiteCode = "A0007"
