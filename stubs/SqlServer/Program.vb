@@ -58,8 +58,12 @@ Public Module Program
                             Run(db, reply, Tds.ReadBatch(payload), Nothing)
                         Case &H3
                             Dim params As New List(Of MySqlParameter)
-                            Dim sql As String = Tds.ReadRpc(payload, params)
-                            Run(db, reply, sql, params)
+                            Try
+                                Run(db, reply, Tds.ReadRpc(payload, params), params)
+                            Catch ex As NotSupportedException
+                                reply.Error(50000, ex.Message)
+                                reply.Done(&H2, 0)
+                            End Try
                         Case &H6
                             reply.Done(&H20, 0)
                         Case Else
