@@ -128,6 +128,7 @@ Public Module Program
                 End Using
             End Using
         Catch ex As Exception When TypeOf ex Is MySqlException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is NotSupportedException
+            Console.Error.WriteLine(ex.Message & " in: " & sql)
             reply.Clear()
             reply.Error(If(TypeOf ex Is MySqlException, DirectCast(ex, MySqlException).Number, 50000), ex.Message)
             reply.Done(&H2, 0)

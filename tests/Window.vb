@@ -1,0 +1,163 @@
+' Test helper: starts SellaTec as the program starts (My.MyApplication.Main) on one UI thread,
+' drives its window from the tests through that thread, and reads and closes its message boxes.
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports System.Threading
+
+Public Module Window
+    Private mForm As SellaTec.trnInvoiceJournal
+    Private mThread As Thread
+    Private mUi As Control
+    ''' <summary>The texts of the message boxes shown since the start, in order.</summary>
+    Public ReadOnly Boxes As New List(Of String)
+    ''' <summary>Buttons to press on the next message boxes ("Yes", "No"); OK or the first otherwise.</summary>
+    Public ReadOnly Answers As New Queue(Of String)
+
+    ''' <summary>Ends the program and empties its database.</summary>
+    Public Sub Empty()
+        Quit()
+        For Each table As String In {"mstParty", "mstLedger", "mstSubLedger", "mstLedgerDetail", "mstEmployee", "mstCost",
+                                     "mstHSNDetail", "mstItem", "mstItemCoin", "mstItemStamp", "mstCoinCountry", "mstCoinCurrency",
+                                     "mstProject", "mstDayBook", "mstGateway", "trnPurchaseOrderHead", "trnInvoiceJournal",
+                                     "trnInvoiceJournalBody", "trnInvoiceJournalItemDetail"}
+            Exec("Delete From " & table)
+        Next
+    End Sub
+
+    ''' <summary>Starts the program on the database as it is and waits for its window.</summary>
+    Public Function Start() As SellaTec.trnInvoiceJournal
+        Quit()
+        SyncLock Boxes
+            Boxes.Clear()
+        End SyncLock
+        Answers.Clear()
+        Dim started As New ManualResetEvent(False)
+        mThread = New Thread(Sub()
+                                 mUi = New Control()
+                                 mUi.CreateControl()
+                                 Dim watch As New System.Windows.Forms.Timer With {.Interval = 50}
+                                 AddHandler watch.Tick, AddressOf Watch_Tick
+                                 watch.Start()
+                                 started.Set()
+                                 SellaTec.My.MyApplication.Main(New String() {})
+                             End Sub)
+        mThread.SetApartmentState(ApartmentState.STA)
+        mThread.IsBackground = True
+        mThread.Start()
+        Dim until As Date = Now.AddSeconds(60)
+        Do
+            Thread.Sleep(100)
+            mForm = FindForm()
+            If Now > until Then Throw New TimeoutException("The window did not open")
+        Loop Until mForm IsNot Nothing AndAlso mForm.IsHandleCreated AndAlso [Get](Function() mForm.Visible)
+        Return mForm
+    End Function
+
+    Private Function FindForm() As SellaTec.trnInvoiceJournal
+        Try
+            Return Application.OpenForms.OfType(Of SellaTec.trnInvoiceJournal)().FirstOrDefault()
+        Catch ex As InvalidOperationException
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>Closes the window, which ends the program, and waits for its thread.</summary>
+    Public Sub Quit()
+        If mForm IsNot Nothing AndAlso Not mForm.IsDisposed AndAlso mThread.IsAlive Then
+            Try
+                mForm.BeginInvoke(New Action(AddressOf mForm.Close))
+            Catch ex As InvalidOperationException
+            End Try
+        End If
+        If mThread IsNot Nothing AndAlso Not mThread.Join(20000) Then Throw New TimeoutException("The program did not end")
+        mForm = Nothing
+    End Sub
+
+    ''' <summary>Whether the program's UI thread has ended.</summary>
+    Public Function Ended() As Boolean
+        Return mThread Is Nothing OrElse mThread.Join(10000)
+    End Function
+
+    Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
+            Dim text As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+            SyncLock Boxes
+                Boxes.Add(text)
+            End SyncLock
+            Dim buttons As List(Of Button) = f.Controls.OfType(Of Button)().ToList()
+            Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), "OK")
+            Dim button As Button = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer)
+            If button Is Nothing Then button = buttons.First()
+            button.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>Runs the action on the UI thread and lets the window settle.</summary>
+    Public Sub [Do](ByVal action As Action)
+        mUi.Invoke(Sub()
+                         action()
+                         Application.DoEvents()
+                     End Sub)
+    End Sub
+
+    Public Function [Get](Of T)(ByVal value As Func(Of T)) As T
+        Return CType(mUi.Invoke(value), T)
+    End Function
+
+    ''' <summary>Gives the control the focus and types the keys into it, as SendKeys writes them.</summary>
+    Public Sub Keys(ByVal control As Control, ByVal typed As String)
+        [Do](Sub()
+                 If Not control.Focused Then control.Focus()
+                 Application.DoEvents()
+                 SendKeys.SendWait(typed)
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    ''' <summary>Types the keys into whichever control has the focus.</summary>
+    Public Sub Keys(ByVal typed As String)
+        [Do](Sub()
+                 SendKeys.SendWait(typed)
+                 Application.DoEvents()
+             End Sub)
+    End Sub
+
+    Public Sub Click(ByVal button As Button)
+        Keys(button, " ")
+    End Sub
+
+    ''' <summary>The message boxes shown so far, joined by "|".</summary>
+    Public Function Shown() As String
+        SyncLock Boxes
+            Return String.Join("|", Boxes)
+        End SyncLock
+    End Function
+
+    Private Function Command(ByVal sql As String, ByVal values As Object()) As SqlCommand
+        Dim con As New SqlConnection(Configuration.ConfigurationManager.ConnectionStrings("Welbedex").ConnectionString)
+        con.Open()
+        Dim cmd As New SqlCommand(sql, con)
+        For i As Integer = 0 To values.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, values(i))
+        Next
+        Return cmd
+    End Function
+
+    ''' <summary>Runs a statement on the program's database; values are @p0, @p1, ...</summary>
+    Public Sub Exec(ByVal sql As String, ByVal ParamArray values As Object())
+        Using cmd As SqlCommand = Command(sql, values)
+            cmd.ExecuteNonQuery()
+            cmd.Connection.Close()
+        End Using
+    End Sub
+
+    Public Function Rows(ByVal sql As String, ByVal ParamArray values As Object()) As DataTable
+        Using cmd As SqlCommand = Command(sql, values)
+            Dim table As New DataTable
+            table.Load(cmd.ExecuteReader())
+            cmd.Connection.Close()
+            Return table
+        End Using
+    End Function
+End Module
