@@ -1,6 +1,7 @@
 ' Test helper: starts SellaTec as the program starts (My.MyApplication.Main) on one UI thread,
 ' drives its window from the tests through that thread, and reads and closes its message boxes.
 Imports System.Data.SqlClient
+Imports System.Diagnostics
 Imports System.Reflection
 Imports System.Threading
 
@@ -105,28 +106,47 @@ Public Module Window
         Return CType(mUi.Invoke(value), T)
     End Function
 
-    ''' <summary>Gives the control the focus and types the keys into it, as SendKeys writes them.</summary>
-    Public Sub Keys(ByVal control As Control, ByVal typed As String)
+    ''' <summary>Gives the control the focus and presses the keys (xdotool key names: "F4 Down Return").</summary>
+    Public Sub Keys(ByVal control As Control, ByVal names As String)
+        FocusOn(control)
+        Keys(names)
+    End Sub
+
+    ''' <summary>Presses the keys on whatever has the focus, through the X server as a keyboard does.</summary>
+    Public Sub Keys(ByVal names As String)
+        Xdotool("key", "--delay", "20", names)
+    End Sub
+
+    ''' <summary>Gives the control the focus and types the text into it.</summary>
+    Public Sub Type(ByVal control As Control, ByVal text As String)
+        FocusOn(control)
+        Xdotool("type", "--delay", "20", text)
+    End Sub
+
+    Private Sub FocusOn(ByVal control As Control)
         [Do](Sub()
                  If Not control.Focused Then control.Focus()
-                 Application.DoEvents()
-                 SendKeys.SendWait(typed)
-                 Application.DoEvents()
              End Sub)
     End Sub
 
-    ''' <summary>Types the keys into whichever control has the focus.</summary>
-    Public Sub Keys(ByVal typed As String)
-        [Do](Sub()
-                 SendKeys.SendWait(typed)
-                 Application.DoEvents()
-             End Sub)
+    ''' <summary>Runs xdotool, then lets the window take the events it made.</summary>
+    Private Sub Xdotool(ByVal command As String, ByVal delayFlag As String, ByVal delay As String, ByVal input As String)
+        Dim args As New List(Of String) From {command, delayFlag, delay}
+        If command = "key" Then args.AddRange(input.Split(" "c)) Else args.Add(input)
+        Dim start As New ProcessStartInfo("xdotool", String.Join(" ", args.Select(Function(a) """" & a.Replace("\", "\\").Replace("""", "\""") & """"))) With {.UseShellExecute = False}
+        Using p As Process = Process.Start(start)
+            p.WaitForExit()
+        End Using
+        For i As Integer = 1 To 4
+            Thread.Sleep(40)
+            [Do](Sub()
+                 End Sub)
+        Next
     End Sub
 
     Public Sub Click(ByVal button As Button)
-        Keys(button, " ")
+        Keys(button, "space")
     End Sub
-
     ''' <summary>The message boxes shown so far, joined by "|".</summary>
     Public Function Shown() As String
         SyncLock Boxes

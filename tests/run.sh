@@ -7,4 +7,4 @@ root=$(cd "$(dirname "$0")/.." && pwd)
 dotnet build "$root/tests/tests.vbproj" -nologo -v q
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 LANG=en_GB.UTF-8 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" \
-    mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" "$root/tests/bin/Debug/net48/tests.dll" -parallel none "$@"
+    bash -c 'openbox >/dev/null 2>&1 & exec "$@"' - mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" "$root/tests/bin/Debug/net48/tests.dll" -parallel none "$@"
