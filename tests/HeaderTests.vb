@@ -111,4 +111,54 @@ Public Class HeaderTests
         Assert.Equal("", Window.Get(Function() f.ddlijPartyCode.Text))
         Assert.Equal("MATERIAL", Window.Get(Function() f.ddlijType.Text))
     End Sub
+    <Fact>
+    Public Sub TheBillAmountCopiesToPayableDebitAndTotal()
+        PickType("Down")
+        Type(f.txtijBillAmount, "1250.50")
+        Keys("Return")
+        Assert.Equal("1250.50", Window.Get(Function() f.txtijPayableAmount.Text))
+        Assert.Equal("1250.50", Window.Get(Function() f.txtijDebitAmount.Text))
+        Assert.Equal("1250.50", Window.Get(Function() f.txtTotalAmount.Text))
+        Assert.NotEqual("txtijBillAmount", Focused())
+        Type(f.txtijBillAmount, "7")
+        Keys("Tab")
+        Assert.Equal("1250.507", Window.Get(Function() f.txtijDebitAmount.Text))
+    End Sub
+
+    <Fact>
+    Public Sub AmountBoxesTakeOnlyDigitsPointAndBackspace()
+        Type(f.txtijBillAmount, "12x.5a")
+        Keys("BackSpace")
+        Type(f.txtijCustomTotal, "3y4")
+        Assert.Equal("12.", Window.Get(Function() f.txtijBillAmount.Text))
+        Assert.Equal("34", Window.Get(Function() f.txtijCustomTotal.Text))
+    End Sub
+
+    <Fact>
+    Public Sub TaxTotalsFormatOnEnterAndAddUpToTotalTaxes()
+        Type(f.txtijCustomTotal, "100")
+        Keys("Return")
+        Type(f.txtijVATTotal, "18.5")
+        Keys("Return")
+        Type(f.txtijServiceTotal, "0")
+        Keys("Return")
+        Type(f.txtijOtherTaxTotal, "1.25")
+        Keys("Return")
+        Assert.Equal("100.00", Window.Get(Function() f.txtijCustomTotal.Text))
+        Assert.Equal("18.50", Window.Get(Function() f.txtijVATTotal.Text))
+        Assert.Equal("1.25", Window.Get(Function() f.txtijOtherTaxTotal.Text))
+        Assert.Equal("119.75", Window.Get(Function() f.TxtTotalTaxes.Text))
+        Assert.True(Window.Get(Function() f.txtijVATNo.Enabled))
+        Assert.False(Window.Get(Function() f.txtijServiceNo.Enabled))
+        Assert.True(Window.Get(Function() f.txtijOtherTaxRegnNo.Enabled))
+    End Sub
+
+    <Fact>
+    Public Sub TheFocusedBoxIsLightCyanAndTurnsWhiteOnLeaving()
+        Type(f.txtijPartyBillNo, "B1")
+        Assert.Equal(Drawing.Color.LightCyan, Window.Get(Function() f.txtijPartyBillNo.BackColor))
+        Keys("Return")
+        Assert.Equal(Drawing.Color.White, Window.Get(Function() f.txtijPartyBillNo.BackColor))
+        Assert.Equal("txtijPartyBillDate", Focused())
+    End Sub
 End Class

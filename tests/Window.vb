@@ -96,14 +96,21 @@ Public Module Window
 
     ''' <summary>Runs the action on the UI thread and lets the window settle.</summary>
     Public Sub [Do](ByVal action As Action)
-        mUi.Invoke(Sub()
-                         action()
-                         Application.DoEvents()
-                     End Sub)
+        [Get](Function()
+                  action()
+                  Application.DoEvents()
+                  Return True
+              End Function)
     End Sub
 
+    ''' <summary>Reads a value on the UI thread, while the program runs.</summary>
     Public Function [Get](Of T)(ByVal value As Func(Of T)) As T
-        Return CType(mUi.Invoke(value), T)
+        If Not mThread.IsAlive Then Throw New InvalidOperationException("The program has ended")
+        Dim pending As IAsyncResult = mUi.BeginInvoke(value)
+        Do Until pending.AsyncWaitHandle.WaitOne(200)
+            If Not mThread.IsAlive Then Throw New InvalidOperationException("The program has ended")
+        Loop
+        Return CType(mUi.EndInvoke(pending), T)
     End Function
 
     ''' <summary>Gives the control the focus and presses the keys (xdotool key names: "F4 Down Return").</summary>
@@ -139,8 +146,8 @@ Public Module Window
         End Using
         For i As Integer = 1 To 4
             Thread.Sleep(40)
-            [Do](Sub()
-                 End Sub)
+            If mThread.IsAlive Then [Do](Sub()
+                                         End Sub)
         Next
     End Sub
 

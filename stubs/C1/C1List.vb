@@ -158,7 +158,6 @@ Namespace C1.Win.C1List
             End Get
             Set(ByVal value As String)
                 MyBase.Text = value
-                If mSelected >= 0 AndAlso Not String.Equals(List.CellText(mSelected, 0).TrimEnd(), MyBase.Text.TrimEnd(), StringComparison.OrdinalIgnoreCase) Then mSelected = -1
             End Set
         End Property
 
@@ -228,6 +227,8 @@ Namespace C1.Win.C1List
         End Sub
 
         Protected Overrides Sub OnTextChanged(ByVal e As EventArgs)
+            ' A text that no longer reads the picked row's first column leaves no row picked.
+            If mSelected >= 0 AndAlso Not String.Equals(List.CellText(mSelected, 0).TrimEnd(), MyBase.Text.TrimEnd(), StringComparison.OrdinalIgnoreCase) Then mSelected = -1
             MyBase.OnTextChanged(e)
             If mTyped AndAlso (AutoDropDown OrElse List.Visible) Then
                 OpenList()
