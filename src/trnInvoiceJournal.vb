@@ -24,7 +24,7 @@ Partial Public Class trnInvoiceJournal
 
     Private mTableBody As DataTable
 
-    Private mBodyTotal As String
+    Private mBodyTotal As Decimal
     Private mProject As String
     Private mSubLedgerType As String
     Private mDetailFlag As String

@@ -4,6 +4,7 @@
 ' Only the members that SellaTec calls are here; the designer-only ones are plain values.
 Imports System.ComponentModel
 Imports System.Globalization
+Imports System.Linq
 
 Namespace C1.Win.C1TrueDBGrid
 
@@ -499,9 +500,15 @@ Namespace C1.Win.C1TrueDBGrid
             Return DBNull.Value
         End Function
 
+        ''' <summary>The display text: the edit text, or the value in the column's NumberFormat.</summary>
         Friend Function CellText(ByVal col As Integer) As String
             If mEditing AndAlso col = mCol Then Return mEditText
-            Return Convert.ToString(CellValue(col), CultureInfo.CurrentCulture)
+            Dim v As Object = CellValue(col)
+            Dim format As String = mColumns(col).NumberFormat
+            If Not String.IsNullOrEmpty(format) AndAlso (TypeOf v Is Decimal OrElse TypeOf v Is Double OrElse TypeOf v Is Integer) Then
+                Return DirectCast(v, IFormattable).ToString(format, CultureInfo.CurrentCulture)
+            End If
+            Return Convert.ToString(v, CultureInfo.CurrentCulture)
         End Function
 
         Friend Sub SetCell(ByVal col As Integer, ByVal value As Object)
@@ -877,6 +884,11 @@ Namespace C1.Win.C1TrueDBGrid
 
         Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
             MyBase.OnGotFocus(e)
+            ' The current cell starts on a column that can take the focus.
+            If Not CanFocus(mCol) AndAlso Not mBusy Then
+                Dim c As Integer = Enumerable.Range(0, mDisplay.List.Count).FirstOrDefault(AddressOf CanFocus)
+                If CanFocus(c) Then MoveTo(mRow, c)
+            End If
             Invalidate()
         End Sub
 

@@ -1,0 +1,118 @@
+' J6 ledger lines in the body grid and J7 coin and stamp lines in the item grid, driven through the window.
+Public Class GridTests
+    Implements IDisposable
+
+    Private ReadOnly f As SellaTec.trnInvoiceJournal
+
+    Public Sub New()
+        Empty()
+        Exec("Insert Into mstParty (PartyCode,PartyName,PartyType) Values ('AB001','ABC TRADERS','SUPPLIER')")
+        Exec("Insert Into mstLedger (LedgerACode,LedgerName,LedgerSubType,LedgerDetailFlag,LedgerBillDetailFlag) Values " &
+             "('1100','COIN PURCHASE','NONE','NO','YES'),('1200','FREIGHT','PARTY','YES','NO'),('2511','CASH REMITTANCE','NONE','NO','NO')")
+        Exec("Insert Into mstLedgerDetail (LedgerDetailACode,LedgerDetailPCode,LedgerDetailName) Values ('1200','D1','ROAD')")
+        Exec("Insert Into mstCost (CostCode,CostName) Values ('9999','GENERAL'),('C0001','STORE')")
+        Exec("Insert Into mstHSNDetail (hsnCode,hsnGSTRate) Values ('7118',18)")
+        f = Window.Start()
+        Keys(f.ddlijType, "F4 Down Return")
+        Keys(f.ddlijPartyCode, "F4 Down Return")
+        Type(f.txtijBillAmount, "1000")
+        Keys("Return")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Quit()
+    End Sub
+
+    Private Function Cell(ByVal caption As String) As String
+        Return Window.Get(Function() f.TrueDBGridBody.Columns(caption).Text)
+    End Function
+
+    <Fact>
+    Public Sub ALedgerLineIsWrittenWhenTheUserLeavesIt()
+        Keys(f.TrueDBGridBody, "F4 Down Return")
+        Assert.Equal("9999", Cell("Cost"))
+        Assert.Equal("GENERAL", Cell("CostName"))
+        Assert.Equal("1", Cell("Quantity"))
+        Assert.Equal("1000.00", Cell("Amount"))
+        Assert.Equal("1100", Cell("LCode"))
+        Assert.Equal("COIN PURCHASE", Cell("Ledger"))
+        Assert.Equal("YES", Cell("LedgerBillDetailFlag"))
+        Keys("Tab")
+        Assert.True(Window.Get(Function() f.TrueDBGridBody.Splits(0).DisplayColumns("SLCode").Locked))
+        Assert.True(Window.Get(Function() f.TrueDBGridBody.Splits(0).DisplayColumns("DCode").Locked))
+        Keys("Down")
+        Assert.Equal("", Shown())
+        Dim row As DataRow = Rows("Select * From trnInvoiceJournalBody").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("00000MA0007" & Today.ToString("yyyyMMdd") & "0001", CStr(row("ijbTrnIDNo")))
+        Assert.Equal("1100", CStr(row("ijbDebitAccount")))
+        Assert.Equal("9999", CStr(row("ijbDebitCostCode")))
+        Assert.Equal(1000D, CDec(row("ijbItemAmount")))
+        Assert.Equal("1000.00", Window.Get(Function() f.TrueDBGridBody.Columns("Amount").FooterText))
+    End Sub
+    Private Sub Tabs(ByVal count As Integer)
+        Keys(String.Join(" ", Enumerable.Repeat("Tab", count)))
+    End Sub
+
+    Private Function Locked(ByVal caption As String) As Boolean
+        Return Window.Get(Function() f.TrueDBGridBody.Splits(0).DisplayColumns(caption).Locked)
+    End Function
+
+    <Fact>
+    Public Sub ALedgerPickedByNameSetsTheSiteCostAnd2511BecomesSiteRemittance()
+        Keys(f.TrueDBGridBody, "Tab F4 Down Return Tab")
+        Assert.Equal("2911", Cell("LCode"))
+        Assert.Equal("SITE REMITTANCE", Cell("Ledger"))
+        Assert.Equal("A0007", Cell("Cost"))
+        Assert.Equal("Sample Traders", Cell("CostName"))
+        Assert.True(Locked("SubLedger"))
+    End Sub
+
+    <Fact>
+    Public Sub ALedgerWithASubLedgerTypeAndDetailsOpensAndFillsThoseLists()
+        Keys(f.TrueDBGridBody, "F4 Down Down Return Tab")
+        Assert.False(Locked("SLCode"))
+        Assert.False(Locked("DCode"))
+        Assert.Equal("AB001", Window.Get(Function() CStr(DirectCast(f.BodySlCode.DataSource, DataTable).Rows(0)(0))))
+        Assert.Equal("D1", Window.Get(Function() CStr(DirectCast(f.BodyDCode.DataSource, DataTable).Rows(0)(0))))
+        Keys("Down")
+        Keys(f.TrueDBGridBody, "Tab F4 Down Return Tab Tab F4 Down Return Tab")
+        Assert.Equal("Select Sub Ledger Code", Shown())
+        Assert.Equal("AB001", Cell("SLCode"))
+        Assert.Equal("ABC TRADERS", Cell("SubLedger"))
+        Assert.Equal("A0007", Cell("Cost"))
+        Assert.Equal("D1", Cell("DCode"))
+        Assert.Equal("ROAD", Cell("Detail"))
+        Keys("Down")
+        Assert.Equal("Select Sub Ledger Code", Shown())
+        Assert.Equal("AB001|D1", CStr(Rows("Select Concat(ijbDebitSubAccount,'|',ijbDebitDetailCode) From trnInvoiceJournalBody").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub DiscountAndHsnGiveNetAmountAndRoundedGst()
+        Keys(f.TrueDBGridBody, "F4 Down Return")
+        Tabs(8)
+        Keys("4 period 5 Tab Tab F4 Down Return Tab")
+        Assert.Equal("955.00", Cell("Net Amount"))
+        Assert.Equal("18.00", Cell("GSTRate"))
+        Assert.Equal("172.00", Cell("GSTAmt"))
+        Keys("Down")
+        Assert.Equal("172.00", Window.Get(Function() f.TrueDBGridBody.Columns("GSTAmt").FooterText))
+        Assert.Equal("172.00", Window.Get(Function() f.txtijOtherTaxTotal.Text))
+        Assert.Equal("7118", CStr(Rows("Select ijbDespatchTo From trnInvoiceJournalBody").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnAndRowChecksRefuseTheLine()
+        Keys(f.TrueDBGridBody, "F4 Down Return Tab")
+        Keys("shift+Tab BackSpace Tab")
+        Assert.Equal("1100", Cell("LCode"))
+        Tabs(5)
+        Keys("BackSpace 0 Tab Down")
+        Keys("shift+Tab BackSpace 1")
+        Tabs(6)
+        Keys("1 0 0 Tab")
+        Keys("BackSpace 1 2 Tab")
+        Assert.Equal("Select Ledger Code|Quantity Must be value|GSTRate Not Equal Or Grater Than 100|HSCODE Can Not Be Blank", Shown())
+        Assert.Equal(0, Rows("Select * From trnInvoiceJournalBody").Rows.Count)
+    End Sub
+End Class
