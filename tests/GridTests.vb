@@ -12,6 +12,8 @@ Public Class GridTests
         Exec("Insert Into mstLedgerDetail (LedgerDetailACode,LedgerDetailPCode,LedgerDetailName) Values ('1200','D1','ROAD')")
         Exec("Insert Into mstCost (CostCode,CostName) Values ('9999','GENERAL'),('C0001','STORE')")
         Exec("Insert Into mstHSNDetail (hsnCode,hsnGSTRate) Values ('7118',18)")
+        Exec("Insert Into mstCoinCountry (CoinCountryCode,CoinCountryName) Values ('IN','INDIA'),('NP','NEPAL')")
+        Exec("Insert Into mstCoinCurrency (CurrencyCode,CurrencyName) Values ('USD','DOLLAR')")
         f = Window.Start()
         Keys(f.ddlijType, "F4 Down Return")
         Keys(f.ddlijPartyCode, "F4 Down Return")
@@ -114,5 +116,52 @@ Public Class GridTests
         Keys("BackSpace 1 2 Tab")
         Assert.Equal("Select Ledger Code|Quantity Must be value|GSTRate Not Equal Or Grater Than 100|HSCODE Can Not Be Blank", Shown())
         Assert.Equal(0, Rows("Select * From trnInvoiceJournalBody").Rows.Count)
+    End Sub
+    <Fact>
+    Public Sub SavedLinesAreRefusedWhenRepeatedAndUpdatedMovedAndDeletedInPlace()
+        Keys(f.TrueDBGridBody, "F4 Down Return Down")
+        Keys("F4 Down Return Down")
+        Assert.Equal("Entry With These Specification Already Exists In This Voucher", Shown())
+        Keys("Up Up")
+        Tabs(7)
+        Keys("BackSpace 8 0 0 Tab")
+        Assert.Equal("800", Window.Get(Function() f.TrueDBGridBody.Columns("Amount").FooterText))
+        Keys("Down Up")
+        Assert.Equal(800D, CDec(Rows("Select ijbItemAmount From trnInvoiceJournalBody").Rows(0)(0)))
+        Keys("shift+Tab shift+Tab shift+Tab shift+Tab shift+Tab F4 Down Down Return Tab Down Up")
+        Assert.Equal("C0001", CStr(Rows("Select ijbDebitCostCode From trnInvoiceJournalBody").Rows(0)(0)))
+        Keys("Delete")
+        Assert.Equal("00000", CStr(Rows("Select DeleteCode From trnInvoiceJournalBody").Rows(0)(0)))
+        Assert.Equal(1, Rows("Select * From trnInvoiceJournalBody").Rows.Count)
+    End Sub
+
+    ''' <summary>Saves a ledger line 1100 and moves back onto it, so item lines go under it.</summary>
+    Private Sub LedgerLine()
+        Keys(f.TrueDBGridBody, "F4 Down Return Down Up")
+    End Sub
+
+    Private Function ItemCell(ByVal caption As String) As String
+        Return Window.Get(Function() f.TrueDBGridItemDetail.Columns(caption).Text)
+    End Function
+
+    <Fact>
+    Public Sub ANewCoinLineCreatesTheItemAndIsWritten()
+        LedgerLine()
+        Keys(f.TrueDBGridItemDetail, "Tab")
+        Keys("G O L D space M O H U R")
+        Keys("Tab F4 Down Return Tab 2 0 1 9 Tab 2 Tab F4 Down Return Tab 5 0 0 Tab")
+        Assert.Equal("1", ItemCell("SLNo"))
+        Assert.Equal("IN", ItemCell("CountryCode"))
+        Assert.Equal("USD", ItemCell("CurrCode"))
+        Assert.Equal("1000.000", ItemCell("OtherAmt"))
+        Keys("Tab")
+        Assert.Equal("", Shown())
+        Dim row As DataRow = Rows("Select * From trnInvoiceJournalItemDetail").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("NUM2019000001000001", CStr(row("ijiItemCode")))
+        Assert.Equal("1100", CStr(row("ijiBodyLCode")))
+        Assert.Equal(2D, CDec(row("ijiItemQuantity")))
+        Assert.Equal(1000D, CDec(row("ijiItemOtherAmount")))
+        Assert.Equal("GOLD MOHUR", CStr(Rows("Select ItemTitle From mstItemCoin Where ItemCode='NUM2019000001000001'").Rows(0)(0)))
+        Assert.Equal("IN", CStr(Rows("Select ItemCountry From mstItem Where ItemCode='NUM2019000001000001'").Rows(0)(0)))
     End Sub
 End Class
