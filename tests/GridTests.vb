@@ -2,7 +2,7 @@
 Public Class GridTests
     Implements IDisposable
 
-    Private ReadOnly f As SellaTec.trnInvoiceJournal
+    Private f As SellaTec.trnInvoiceJournal
 
     Public Sub New()
         Empty()
@@ -14,6 +14,11 @@ Public Class GridTests
         Exec("Insert Into mstHSNDetail (hsnCode,hsnGSTRate) Values ('7118',18)")
         Exec("Insert Into mstCoinCountry (CoinCountryCode,CoinCountryName) Values ('IN','INDIA'),('NP','NEPAL')")
         Exec("Insert Into mstCoinCurrency (CurrencyCode,CurrencyName) Values ('USD','DOLLAR')")
+        Open()
+    End Sub
+
+    ''' <summary>Starts the program and fills a MATERIAL header of party AB001 with a bill of 1000.</summary>
+    Private Sub Open()
         f = Window.Start()
         Keys(f.ddlijType, "F4 Down Return")
         Keys(f.ddlijPartyCode, "F4 Down Return")
@@ -163,5 +168,75 @@ Public Class GridTests
         Assert.Equal(1000D, CDec(row("ijiItemOtherAmount")))
         Assert.Equal("GOLD MOHUR", CStr(Rows("Select ItemTitle From mstItemCoin Where ItemCode='NUM2019000001000001'").Rows(0)(0)))
         Assert.Equal("IN", CStr(Rows("Select ItemCountry From mstItem Where ItemCode='NUM2019000001000001'").Rows(0)(0)))
+    End Sub
+    ''' <summary>Types a coin line from the Item Name cell: name, country INDIA, year, quantity, dollars and rate.</summary>
+    Private Sub CoinLine(ByVal name As String, ByVal year As String, ByVal qty As String, ByVal rate As String)
+        Keys(f.TrueDBGridItemDetail, "Tab")
+        Type(f.TrueDBGridItemDetail, name)
+        Keys("Tab F4 Down Return Tab")
+        Type(f.TrueDBGridItemDetail, year)
+        Keys("Tab")
+        Type(f.TrueDBGridItemDetail, qty)
+        Keys("Tab F4 Down Return Tab")
+        Type(f.TrueDBGridItemDetail, rate)
+        Keys("Tab Tab")
+    End Sub
+
+    <Fact>
+    Public Sub AnItemPickedByNameBringsItsCatalogueAndTheLineShowsTheNewRate()
+        Exec("Insert Into mstItem (ItemCode,ItemName,ItemIssueYear,ItemCountry) Values ('NUM2019000001000007','SILVER RUPEE','2019','NP')")
+        Exec("Insert Into mstItemCoin (ItemCode,ItemTitle,ItemPurchasePriceINR,ItemStockQuantity,ItemSaleQuantity) Values ('NUM2019000001000007','SILVER RUPEE',100,10,4)")
+        Open()
+        LedgerLine()
+        Keys(f.TrueDBGridItemDetail, "Tab F4 Down Return Tab")
+        Assert.Equal("NUM2019000001000007", ItemCell("Item Code"))
+        Assert.Equal("NEPAL", ItemCell("Country"))
+        Assert.Equal("2019", ItemCell("IssueYear"))
+        Assert.Equal("100.00", ItemCell("CoinStampPurINR"))
+        Assert.Equal("6.00", ItemCell("CoinStampQty"))
+        Keys("Tab Tab 2 Tab F4 Down Return Tab 5 0 Tab Tab")
+        Assert.Equal("", Shown())
+        Assert.Equal("NUM2019000001000007", CStr(Rows("Select ijiItemCode From trnInvoiceJournalItemDetail").Rows(0)(0)))
+        Keys("Up")
+        Assert.Equal("6.000", Window.Get(Function() f.txtStampCoinQty.Text))
+        Assert.Equal("88.89", Window.Get(Function() f.txtStampCoinNewRate.Text))
+    End Sub
+
+    <Fact>
+    Public Sub AnItemLineNeedsALedgerLineAbove()
+        Keys(f.TrueDBGridItemDetail, "Tab Tab Tab 2")
+        Assert.StartsWith("Select Any Ledger Above", Shown())
+        Assert.Equal(0, Window.Get(Function() f.TrueDBGridItemDetail.RowCount))
+    End Sub
+
+    <Fact>
+    Public Sub ItemLineChecksRefuseTheLine()
+        LedgerLine()
+        Keys(f.TrueDBGridItemDetail, "Tab Tab Tab 2 0 1 9 Down")
+        Keys("shift+Tab shift+Tab C O P P E R Tab Tab BackSpace 1 9 Down")
+        Keys("BackSpace 2 0 1 9 Down")
+        Keys("Tab 3 Down")
+        Keys("Tab Tab 5 Down")
+        Assert.Equal("Select Any Item|Issue Year Accept Only 4 Digit Numeric Value|Qty Must Be Digit |OtherRate Must Be Digit |Select Any Country", Shown())
+        Assert.Equal(0, Rows("Select * From trnInvoiceJournalItemDetail").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub AStampCodeOnACoinLineIsRefused()
+        Exec("Insert Into mstItem (ItemCode,ItemName,ItemIssueYear,ItemCountry) Values ('STA2019000001000003','PENNY BLACK','2019','IN')")
+        Open()
+        LedgerLine()
+        Keys(f.TrueDBGridItemDetail, "F4 Down Return Tab Tab Tab Tab 1 Tab Tab 9 Tab Tab")
+        Assert.Equal("Coin Code Start With (NUM)", Shown())
+        Assert.Equal(0, Rows("Select * From trnInvoiceJournalItemDetail").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ItemFootersFollowTheDatabaseAndDeleteSoftDeletesTheLine()
+        LedgerLine()
+        CoinLine("GOLD MOHUR", "2019", "2", "500")
+        Assert.Equal("2.000", Window.Get(Function() f.TrueDBGridItemDetail.Columns("QTY").FooterText))
+        Keys("Up Delete")
+        Assert.Equal("00000", CStr(Rows("Select DeleteCode From trnInvoiceJournalItemDetail").Rows(0)(0)))
     End Sub
 End Class
