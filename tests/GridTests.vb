@@ -36,6 +36,7 @@ Public Class GridTests
 
     <Fact>
     Public Sub ALedgerLineIsWrittenWhenTheUserLeavesIt()
+        Exec("Insert Into trnInvoiceJournalBody (ijbTrnIDNo,ijbCurrencyCode) Values ('00000MA0007201901010001','INR')")
         Keys(f.TrueDBGridBody, "F4 Down Return")
         Assert.Equal("9999", Cell("Cost"))
         Assert.Equal("GENERAL", Cell("CostName"))
@@ -49,7 +50,8 @@ Public Class GridTests
         Assert.True(Window.Get(Function() f.TrueDBGridBody.Splits(0).DisplayColumns("DCode").Locked))
         Keys("Down")
         Assert.Equal("", Shown())
-        Dim row As DataRow = Rows("Select * From trnInvoiceJournalBody").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("00000", CStr(Rows("Select DeleteCode From trnInvoiceJournalBody Where ijbTrnIDNo='00000MA0007201901010001'").Rows(0)(0)))
+        Dim row As DataRow = Rows("Select * From trnInvoiceJournalBody Where DeleteCode Is Null").Rows.Cast(Of DataRow)().Single()
         Assert.Equal("00000MA0007" & Today.ToString("yyyyMMdd") & "0001", CStr(row("ijbTrnIDNo")))
         Assert.Equal("1100", CStr(row("ijbDebitAccount")))
         Assert.Equal("9999", CStr(row("ijbDebitCostCode")))
