@@ -11,8 +11,6 @@ Public Module Window
     Private mUi As Control
     ''' <summary>The texts of the message boxes shown since the start, in order.</summary>
     Public ReadOnly Boxes As New List(Of String)
-    ''' <summary>Buttons to press on the next message boxes ("Yes", "No"); OK or the first otherwise.</summary>
-    Public ReadOnly Answers As New Queue(Of String)
 
     ''' <summary>Ends the program and empties its database.</summary>
     Public Sub Empty()
@@ -31,7 +29,6 @@ Public Module Window
         SyncLock Boxes
             Boxes.Clear()
         End SyncLock
-        Answers.Clear()
         Dim started As New ManualResetEvent(False)
         mThread = New Thread(Sub()
                                  mUi = New Control()
@@ -86,11 +83,8 @@ Public Module Window
             SyncLock Boxes
                 Boxes.Add(text)
             End SyncLock
-            Dim buttons As List(Of Button) = f.Controls.OfType(Of Button)().ToList()
-            Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), "OK")
-            Dim button As Button = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer)
-            If button Is Nothing Then button = buttons.First()
-            button.PerformClick()
+            ' The window's message boxes have only OK.
+            f.Controls.OfType(Of Button)().First().PerformClick()
         Next
     End Sub
 

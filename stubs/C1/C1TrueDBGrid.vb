@@ -229,10 +229,8 @@ Namespace C1.Win.C1TrueDBGrid
     Public Class RowColChangeEventArgs
         Inherits EventArgs
         Public ReadOnly Property LastRow As Integer
-        Public ReadOnly Property LastCol As Integer
-        Public Sub New(ByVal lastRow As Integer, ByVal lastCol As Integer)
+        Public Sub New(ByVal lastRow As Integer)
             Me.LastRow = lastRow
-            Me.LastCol = lastCol
         End Sub
     End Class
 
@@ -503,7 +501,10 @@ Namespace C1.Win.C1TrueDBGrid
         ''' <summary>The display text: the edit text, or the value in the column's NumberFormat.</summary>
         Friend Function CellText(ByVal col As Integer) As String
             If mEditing AndAlso col = mCol Then Return mEditText
-            Dim v As Object = CellValue(col)
+            Return Formatted(CellValue(col), col)
+        End Function
+
+        Private Function Formatted(ByVal v As Object, ByVal col As Integer) As String
             Dim format As String = mColumns(col).NumberFormat
             If Not String.IsNullOrEmpty(format) AndAlso (TypeOf v Is Decimal OrElse TypeOf v Is Double OrElse TypeOf v Is Integer) Then
                 Return DirectCast(v, IFormattable).ToString(format, CultureInfo.CurrentCulture)
@@ -634,7 +635,7 @@ Namespace C1.Win.C1TrueDBGrid
                 mCol = Math.Max(0, Math.Min(col, Math.Max(0, mColumns.List.Count - 1)))
                 ScrollIntoView()
                 Invalidate()
-                If mRow <> lastRow OrElse mCol <> lastCol Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs(lastRow, lastCol))
+                If mRow <> lastRow OrElse mCol <> lastCol Then RaiseEvent RowColChange(Me, New RowColChangeEventArgs(lastRow))
                 Return True
             Finally
                 mBusy = False
@@ -842,9 +843,7 @@ Namespace C1.Win.C1TrueDBGrid
         Private Function Shown(ByVal row As Integer, ByVal col As Integer) As String
             If row = mRow AndAlso col = mCol AndAlso mEditing Then Return mEditText & "|"
             Dim v As Object = If(row < RowCount, mTable.DefaultView(row).Row(col), If(mPending IsNot Nothing AndAlso row = mRow, mPending(col), DBNull.Value))
-            Dim f As String = mColumns(col).NumberFormat
-            If Not String.IsNullOrEmpty(f) AndAlso (TypeOf v Is Decimal OrElse TypeOf v Is Double) Then Return CDec(v).ToString(f, CultureInfo.CurrentCulture)
-            Return Convert.ToString(v, CultureInfo.CurrentCulture)
+            Return Formatted(v, col)
         End Function
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
