@@ -1,7 +1,7 @@
 #!/bin/bash
 # Starts the database side that SellaTec needs on this machine: MariaDB on 127.0.0.1:3307 (data in
 # .data/ at the top of the repository) and the SQL Server stand-in (stubs/SqlServer) on
-# 127.0.0.1:14330, which creates the Welbedex database from src/Database/Welbedex.sql. Returns when
+# 127.0.0.1:14330, which creates the Welbedex database from src/Database/Welbedex.sql when it does not exist yet. Returns when
 # the stand-in answers. Both run in the background until they are stopped.
 set -e
 root=$(cd "$(dirname "$0")/.." && pwd)

@@ -1,7 +1,8 @@
 ' Stand-in for SQL Server. It listens on 127.0.0.1, speaks enough TDS 7.4 for Mono's SqlClient
 ' (pre-login, login, SQL batches, sp_executesql calls, results, row counts and errors) and runs
 ' each statement in MariaDB, its parameters passed as parameters, after TSql.Translate.
-' On start it creates the database and runs the schema script.
+' On start it creates the database and runs the schema script when the database does not exist yet,
+' so what was saved before is kept.
 ' Usage: SqlServer <port> <MariaDB connection string without database> <database> <schema.sql>
 Imports System.IO
 Imports System.Net
@@ -18,13 +19,20 @@ Public Module Program
         Dim database As String = args(2)
         Using setup As New MySqlConnection(args(1))
             setup.Open()
-            Using cmd As New MySqlCommand("DROP DATABASE IF EXISTS `" & database & "`; CREATE DATABASE `" & database & "` CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci", setup)
-                cmd.ExecuteNonQuery()
+            Dim exists As Boolean
+            Using cmd As New MySqlCommand("SELECT COUNT(*) FROM information_schema.SCHEMATA WHERE SCHEMA_NAME = @db", setup)
+                cmd.Parameters.AddWithValue("@db", database)
+                exists = Convert.ToInt64(cmd.ExecuteScalar()) > 0
             End Using
-            setup.ChangeDatabase(database)
-            Using cmd As New MySqlCommand(TSql.Translate(File.ReadAllText(args(3))), setup)
-                cmd.ExecuteNonQuery()
-            End Using
+            If Not exists Then
+                Using cmd As New MySqlCommand("CREATE DATABASE `" & database & "` CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci", setup)
+                    cmd.ExecuteNonQuery()
+                End Using
+                setup.ChangeDatabase(database)
+                Using cmd As New MySqlCommand(TSql.Translate(File.ReadAllText(args(3))), setup)
+                    cmd.ExecuteNonQuery()
+                End Using
+            End If
         End Using
         MariaDb = args(1) & ";Database=" & database
         Dim listener As New TcpListener(IPAddress.Loopback, port)
