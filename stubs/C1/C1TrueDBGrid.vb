@@ -360,7 +360,8 @@ Namespace C1.Win.C1TrueDBGrid
     ''' <summary>
     ''' An editable grid bound to a DataTable, with an add-new row under the last row and a footer
     ''' line. The user moves with the mouse, Tab, Enter and the arrow keys, types into a cell (F2
-    ''' edits it, Backspace clears it, F4 opens its pick-list) and deletes a row with Delete.
+    ''' edits it, Backspace clears it, F4 opens its pick-list, Escape undoes the cell edit, then the
+    ''' row's unwritten changes) and deletes a row with Delete.
     ''' </summary>
     Public Class C1TrueDBGrid
         Inherits Control
@@ -373,6 +374,7 @@ Namespace C1.Win.C1TrueDBGrid
         Private mTable As DataTable
         Private mRow, mCol, mTopRow, mLeftCol As Integer
         Private mPending As DataRow
+        Private mRowOld As Object()
         Private mDirty, mEditing, mBusy As Boolean
         Private mEditText As String = ""
         Private mEditOld As Object
@@ -526,6 +528,7 @@ Namespace C1.Win.C1TrueDBGrid
                     End Try
                 End If
                 If mRow < RowCount Then
+                    If Not mDirty Then mRowOld = mTable.DefaultView(mRow).Row.ItemArray
                     mTable.DefaultView(mRow).Row(col) = v
                 Else
                     If mPending Is Nothing Then mPending = mTable.NewRow()
@@ -591,6 +594,18 @@ Namespace C1.Win.C1TrueDBGrid
         Private Sub CancelEdit()
             CloseDropDown(False)
             mEditing = False
+            Invalidate()
+        End Sub
+
+        ''' <summary>Undoes the current row's unwritten changes; an add-new row is dropped.</summary>
+        Private Sub UndoRow()
+            If Not mDirty Then Return
+            If mPending IsNot Nothing Then
+                mPending = Nothing
+            ElseIf mRowOld IsNot Nothing Then
+                mTable.DefaultView(mRow).Row.ItemArray = mRowOld
+            End If
+            mDirty = False
             Invalidate()
         End Sub
 
@@ -741,11 +756,11 @@ Namespace C1.Win.C1TrueDBGrid
                 Case Keys.F4
                     If dd IsNot Nothing Then
                         CloseDropDown(False)
-                    ElseIf BeginEdit(Nothing) AndAlso mOpenDropDown Is Nothing AndAlso mColumns(mCol).DropDown IsNot Nothing Then
+                    ElseIf mColumns(mCol).DropDown IsNot Nothing AndAlso BeginEdit(Nothing) AndAlso mOpenDropDown Is Nothing Then
                         OpenDropDown()
                     End If
                 Case Keys.Escape
-                    If mEditing Then CancelEdit()
+                    If mEditing Then CancelEdit() Else UndoRow()
                 Case Keys.Delete
                     DeleteRow()
                 Case Else
