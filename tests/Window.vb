@@ -23,7 +23,7 @@ Public Module Window
         Next
     End Sub
 
-    ''' <summary>Starts the program on the database as it is and waits for its window.</summary>
+    ''' <summary>Starts the program on the database as it is and waits until its window has the focus.</summary>
     Public Function Start() As SellaTec.trnInvoiceJournal
         Quit()
         SyncLock Boxes
@@ -47,7 +47,7 @@ Public Module Window
             Thread.Sleep(100)
             mForm = FindForm()
             If Now > until Then Throw New TimeoutException("The window did not open")
-        Loop Until mForm IsNot Nothing AndAlso mForm.IsHandleCreated AndAlso [Get](Function() mForm.Visible)
+        Loop Until mForm IsNot Nothing AndAlso mForm.IsHandleCreated AndAlso [Get](Function() mForm.Visible AndAlso mForm.ContainsFocus)
         Return mForm
     End Function
 
@@ -78,7 +78,8 @@ Public Module Window
 
     Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible Then Continue For
+            ' A box is read once it has the focus, as a user reads it.
+            If f.GetType().Name <> "MessageBoxForm" OrElse Not f.Visible OrElse Not f.ContainsFocus Then Continue For
             Dim text As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
             SyncLock Boxes
                 Boxes.Add(text)
@@ -130,7 +131,7 @@ Public Module Window
              End Sub)
     End Sub
 
-    ''' <summary>Runs xdotool, then lets the window take the events it made.</summary>
+    ''' <summary>Runs xdotool, then waits until the window has handled the events it made.</summary>
     Private Sub Xdotool(ByVal command As String, ByVal delayFlag As String, ByVal delay As String, ByVal input As String)
         Dim args As New List(Of String) From {command, delayFlag, delay}
         If command = "key" Then args.AddRange(input.Split(" "c)) Else args.Add(input)
@@ -138,12 +139,45 @@ Public Module Window
         Using p As Process = Process.Start(start)
             p.WaitForExit()
         End Using
-        For i As Integer = 1 To 4
-            Thread.Sleep(40)
-            If mThread.IsAlive Then [Do](Sub()
-                                         End Sub)
-        Next
+        Settle()
     End Sub
+
+    ''' <summary>
+    ''' Waits, within a time-out, until the window's thread is back in its main loop (no message
+    ''' box or other modal loop open), the window holds the focus again (so the next keys reach it) and
+    ''' no new message box came, three times in a row.
+    ''' </summary>
+    Private Sub Settle()
+        Dim calm As Integer = 0
+        Dim until As Date = Now.AddSeconds(30)
+        Do While calm < 3 AndAlso Now < until
+            Thread.Sleep(40)
+            Dim seen As Integer
+            SyncLock Boxes
+                seen = Boxes.Count
+            End SyncLock
+            Dim idle As Boolean
+            Try
+                idle = [Get](AddressOf AtRest)
+            Catch ex As InvalidOperationException
+                Return
+            End Try
+            SyncLock Boxes
+                calm = If(idle AndAlso Boxes.Count = seen, calm + 1, 0)
+            End SyncLock
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' On the UI thread: whether it is in its main loop and the window holds the focus. Mono may
+    ''' leave no control focused when a message box closes; the window's active control then gets
+    ''' the focus back, as Windows gives it back.
+    ''' </summary>
+    Private Function AtRest() As Boolean
+        If New StackTrace().GetFrames().Count(Function(frame) frame.GetMethod().Name = "RunLoop") <> 1 Then Return False
+        If Form.ActiveForm Is mForm AndAlso Not mForm.ContainsFocus AndAlso mForm.ActiveControl IsNot Nothing Then mForm.ActiveControl.Focus()
+        Return mForm.ContainsFocus
+    End Function
 
     Public Sub Click(ByVal button As Button)
         Keys(button, "space")
