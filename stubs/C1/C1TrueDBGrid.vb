@@ -539,7 +539,7 @@ Namespace C1.Win.C1TrueDBGrid
             Invalidate()
         End Sub
 
-        Private Function CanFocus(ByVal col As Integer) As Boolean
+        Private Shadows Function CanFocus(ByVal col As Integer) As Boolean
             Return col >= 0 AndAlso col < mDisplay.List.Count AndAlso mDisplay(col).Visible AndAlso mDisplay(col).AllowFocus
         End Function
 
