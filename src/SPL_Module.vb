@@ -243,8 +243,8 @@ Module SPL_Module
 
 
     ''' <summary>
-    ''' The ijflag and ijType arguments are not read. Any exception is caught here and not passed to
-    ''' the caller.
+    ''' The ijflag and ijType arguments are not read. Any exception is caught here, its message
+    ''' shown, and not passed to the caller.
     ''' </summary>
     Sub BindBodyLCode(ByVal ijflag As String, ByVal ijType As String, ByVal ddown As C1.Win.C1TrueDBGrid.C1TrueDBDropdown)
         Try
@@ -271,6 +271,7 @@ Module SPL_Module
                 .Refresh()
             End With
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -297,6 +298,7 @@ Module SPL_Module
                 .Refresh()
             End With
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -730,7 +732,7 @@ Module SPL_Module
                         "LedgerACode=@SubCode"
 
             Case "GATEWAY"
-                sqlString = "Select gCode,gName From mstGateway Where (DeleteCode Is Null Or Len(Ltrim(Rtrim(DeleteCode)))=0) Order By gCode"
+                sqlString = "Select gCode,gName From mstGateway Where (DeleteCode Is Null Or Len(Ltrim(Rtrim(DeleteCode)))=0) And gCode=@SubCode Order By gCode"
             Case Else
                 sqlString = "Select PartyCode,PartyName From mstParty Where (Len(DeleteCode)=0 OR DeleteCode Is Null) And PartyCode=@SubCode"
         End Select
@@ -1114,11 +1116,12 @@ Module SPL_Module
     ''' <summary>
     ''' Loads the purchase price, stock quantity and balance quantity of a coin or stamp item into
     ''' the shared pStampCoin fields. The first three characters of the code pick the database. Any
-    ''' other prefix exits with price and balance left at 0.
+    ''' other prefix exits with price, stock and balance left at 0.
     ''' </summary>
     Sub GetCoinStampQtyPurPrice(ByVal sIC As String, ByVal sType As String)
         pStampCoinPurPrice = 0
         pStampCoinQty = 0
+        pStampCoinStockQty = 0
         ' Substring(0, 3) throws when sIC has fewer than three characters.
         Select Case sIC.Substring(0, 3)
             Case "NUM"

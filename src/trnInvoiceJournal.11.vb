@@ -119,6 +119,7 @@ Partial Public Class trnInvoiceJournal
             ' nothing is written.
             If mBodyAdd = True Then
                 MsgBox("Entry With These Specification Already Exists In This Voucher")
+                e.Cancel = True
                 Exit Sub
             Else
                 ' The grid codes still equal the mDebit values held for the line being edited, so
@@ -173,6 +174,7 @@ Partial Public Class trnInvoiceJournal
                     ' An edit that moves a line onto a key combination already held by another
                     ' line is refused. Nothing is written.
                     MsgBox("Entry With These Specification Already Exists In This Voucher")
+                    e.Cancel = True
                 End If
 
             End If

@@ -59,8 +59,8 @@ Partial Public Class trnInvoiceJournal
             TrueDBGridBody.Columns("LedgerBillDetailFlag").Text = BodyLCode.Columns(4).Text
             TrueDBGridBody.Columns("Ledger").Text = BodyLCode.Columns(1).Text
             TrueDBGridBody.Columns("LCode").Text = BodyLCode.Columns(0).Text
-            BodyLCode.Text = BodyLCode.Columns(1).Text
-            BodyLedger.Text = BodyLCode.Columns(0).Text
+            BodyLCode.Text = BodyLCode.Columns(0).Text
+            BodyLedger.Text = BodyLCode.Columns(1).Text
         End If
     End Sub
     Private Sub BodyLedger_DropDownClose(ByVal sender As Object, ByVal e As EventArgs) Handles BodyLedger.DropDownClose
@@ -282,7 +282,7 @@ Partial Public Class trnInvoiceJournal
     Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Invoices dated before the cutoff print with the pre-GST layout, and those on or after it
         ' with the GST layout. CDate throws if the date box does not hold a valid date.
-        If CDate(txtijDate.Text) < Date.Parse("01/07/2017") Then
+        If CDate(txtijDate.Text) < #7/1/2017# Then
             pReportName = "IJPrint"
         Else
             pReportName = "IJPrintGST"

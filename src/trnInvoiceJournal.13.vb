@@ -36,8 +36,8 @@ Partial Public Class trnInvoiceJournal
                 If IsNumeric(txtijVATTotal.Text) Then txtijVATTotal.Text = String.Format("{0:F3}", Val(txtijVATTotal.Text))
             End If
             ' Sum of the four tax boxes, each read with Val, so a blank box counts as 0. For
-            ' example, 10 + 5.5 + 0 + 2 gives 17.5.
-            TxtTotalTaxes.Text = String.Format("{0:F2}", (Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text)).ToString)
+            ' example, 10 + 5.5 + 0 + 2 gives 17.50.
+            TxtTotalTaxes.Text = String.Format("{0:F2}", Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text))
 
             ' SendKeys queues the Tab, so focus moves only after this handler returns, by which
             ' time the box is formatted and the total updated.
@@ -75,7 +75,7 @@ Partial Public Class trnInvoiceJournal
             Else
                 If IsNumeric(txtijServiceTotal.Text) Then txtijServiceTotal.Text = String.Format("{0:F3}", Val(txtijServiceTotal.Text))
             End If
-            TxtTotalTaxes.Text = String.Format("{0:F2}", (Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text)).ToString)
+            TxtTotalTaxes.Text = String.Format("{0:F2}", Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text))
 
             SendKeys.Send("{TAB}")
         Else
@@ -171,7 +171,7 @@ Partial Public Class trnInvoiceJournal
                 If IsNumeric(txtijOtherTaxTotal.Text) Then txtijOtherTaxTotal.Text = String.Format("{0:F3}", Val(txtijOtherTaxTotal.Text))
             End If
 
-            TxtTotalTaxes.Text = String.Format("{0:F2}", (Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text)).ToString)
+            TxtTotalTaxes.Text = String.Format("{0:F2}", Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text))
 
             SendKeys.Send("{TAB}")
         Else

@@ -107,6 +107,7 @@ Partial Public Class trnInvoiceJournal
         ' This runs only when the cursor moves to another row, not on a column move within the
         ' same row.
         If mLstRow <> CStr(TrueDBGridItemDetail.Bookmark) Then
+            mBodyAddItem = False
             If TrueDBGridItemDetail.RowCount = 0 Then : Exit Sub : End If
             ' Column 2 titled "Item Code" marks the item layout of this grid.
             If TrueDBGridItemDetail.Columns(2).Caption = "Item Code" Then

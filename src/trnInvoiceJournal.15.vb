@@ -185,8 +185,9 @@ Partial Public Class trnInvoiceJournal
                             "       ijiBodySLCode=@BodySLCode  And " &
                             "       ijiBodyDCode=@BodyDCode  And " &
                             "       ijiBodyCostCode=@BodyCostCode  And " &
-                            "       ijiSerial='" & CStr(mSLNo) & "'  "
+                            "       ijiSerial=@OldSerial  "
                             sqlCommand = New SqlClient.SqlCommand(sqlString, sqlPrimaryCon)
+                            sqlCommand.Parameters.AddWithValue("@OldSerial", CStr(mSLNo))
                             sqlCommand.Parameters.AddWithValue("@PartyCode", ddlijPartyCode.Text)
                             sqlCommand.Parameters.AddWithValue("@Serial", TrueDBGridItemDetail.Columns("SLNo").Text.ToUpper)
                             sqlCommand.Parameters.AddWithValue("@ItemCode", TrueDBGridItemDetail.Columns("Item Code").Text.ToUpper)
@@ -277,9 +278,9 @@ Partial Public Class trnInvoiceJournal
                         sqlPrimaryCon.ConnectionString = pSQLConnection
                         sqlPrimaryCon.Open()
                         If TrueDBGridItemDetail.Columns("Item Code").Text = "" Then
-                            ' For an edited line the code is generated from the body grid's
+                            ' For an edited line the code is generated from the line's own
                             ' CoinStamp column.
-                            TrueDBGridItemDetail.Columns("Item Code").Text = GetCoinSerial(TrueDBGridItemDetail.Columns("IssueYear").Text, TrueDBGridBody.Columns("CoinStamp").Text)
+                            TrueDBGridItemDetail.Columns("Item Code").Text = GetCoinSerial(TrueDBGridItemDetail.Columns("IssueYear").Text, TrueDBGridItemDetail.Columns("CoinStamp").Text)
                             Call AddItemAccount()
                             Call AddItemCoinMaster()
                         Else
@@ -316,8 +317,9 @@ Partial Public Class trnInvoiceJournal
                         "       ijiBodySLCode=@BodySLCode  And " &
                         "       ijiBodyDCode=@BodyDCode  And " &
                         "       ijiBodyCostCode=@BodyCostCode  And " &
-                        "       ijiSerial='" & CStr(mSLNo) & "'    "
+                        "       ijiSerial=@OldSerial    "
                         sqlCommand = New SqlClient.SqlCommand(sqlString, sqlPrimaryCon)
+                        sqlCommand.Parameters.AddWithValue("@OldSerial", CStr(mSLNo))
                         sqlCommand.Parameters.AddWithValue("@PartyCode", ddlijPartyCode.Text)
                         sqlCommand.Parameters.AddWithValue("@Serial", TrueDBGridItemDetail.Columns("SLNo").Text.ToUpper)
                         sqlCommand.Parameters.AddWithValue("@ItemCode", TrueDBGridItemDetail.Columns("Item Code").Text.ToUpper)

@@ -96,8 +96,8 @@ Partial Public Class trnInvoiceJournal
         Dim cInrRate As Decimal
         AttachGridBodyItemDetail()
         For rcCount = 0 To TrueDBGridItemDetail.RowCount - 1
-            ' Each item line runs in its own Try, so an exception on one line moves on to the
-            ' next. Any writes already done for that line stay in place.
+            ' Each item line runs in its own Try, so an exception on one line shows its message
+            ' and moves on to the next. Any writes already done for that line stay in place.
             Try
                 ' Only the part of the line not yet applied counts toward stock. Example: a Qty of
                 ' 6 with an OldQty of 4 adds 2, and a line whose OldQty equals its Qty adds 0.
@@ -119,7 +119,7 @@ Partial Public Class trnInvoiceJournal
                     sqlAdapter.SelectCommand = sqlCommand
                     sqlAdapter.Fill(sqlDataSet, "trnCheck")
                     If sqlDataSet.Tables("trnCheck").Rows.Count > 0 Then
-                        Dim xQty As Integer, xInrA As Integer, xInrR As Integer, xOldN As Integer
+                        Dim xQty As Integer, xInrA As Decimal, xInrR As Integer, xOldN As Integer
                         xQty = 0 : xInrA = 0 : xInrR = 0 : xOldN = 0
                         If Val(TrueDBGridItemDetail(rcCount, "CoinStampQty").ToString) > 0 And Val(TrueDBGridItemDetail(rcCount, "CoinStampPurINR").ToString) > 0 Then
                         End If
@@ -243,7 +243,7 @@ Partial Public Class trnInvoiceJournal
                         sqlAdapter.SelectCommand = sqlCommand
                         sqlAdapter.Fill(sqlDataSet, "trnCheck")
                         If sqlDataSet.Tables("trnCheck").Rows.Count > 0 Then
-                            Dim xQty As Integer, xInrA As Integer, xInrR As Integer, xOldN As Integer
+                            Dim xQty As Integer, xInrA As Decimal, xInrR As Integer, xOldN As Integer
                             xQty = 0 : xInrA = 0 : xInrR = 0 : xOldN = 0
                             If Val(TrueDBGridItemDetail(rcCount, "CoinStampQty").ToString) > 0 And Val(TrueDBGridItemDetail(rcCount, "CoinStampPurINR").ToString) > 0 Then
                             End If
@@ -344,6 +344,7 @@ Partial Public Class trnInvoiceJournal
                     End If
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         Next
         AttachGridBodyItemDetail()

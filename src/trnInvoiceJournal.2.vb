@@ -29,8 +29,9 @@ Partial Public Class trnInvoiceJournal
         pSiteName = "Sample Traders"
         pSiteBranch = "A0007"
         pVoucherType = "IJ"
-        pVoucherMode = "ENTRY"
-        pUserType = "ADMIN"
+        ' Mode and user type are kept when the caller has set them before opening the form.
+        If pVoucherMode = "" Then pVoucherMode = "ENTRY"
+        If pUserType = "" Then pUserType = "ADMIN"
 
         ' Closed first because the connection string cannot be changed while the connection is
         ' open.

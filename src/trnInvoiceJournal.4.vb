@@ -142,10 +142,12 @@ Partial Public Class trnInvoiceJournal
         X = 0
         ' Gross is read once here so the proportional split below divides by the same figure.
         X = Val(CalGrossAmount)
+        X = IIf(X = 0, 1, X)
 
         ' Spreads the invoice total over the body lines in proportion to each line's net amount.
         ' For example, with X = 1000, a line net of 250 and a total of 1200, the line gets a gross
-        ' of 300. If X is 0, the division fails in SQL Server.
+        ' of 300. A gross of 0 is replaced by 1, as in the line's own update, so nothing divides
+        ' by zero.
         sqlString = "Update trnInvoiceJournalBody Set " & _
                                "ijbProjectCode=@SiteCode," & _
                                "ijbPartyCode=@PartyCode," & _

@@ -9,11 +9,11 @@ Partial Public Class trnInvoiceJournal
         Dim xOrderByField, xLCondition As String
         ' The old total is reset first so that a failed lookup leaves 0 rather than the previous
         ' voucher's amount.
-        xOrderByField = "" : xLCondition = "" : mTotalOldAmount = 0
+        xOrderByField = "ijDocNo" : xLCondition = "" : mTotalOldAmount = 0
 
         ' Each condition ends with " And " because the key comparison is appended straight after
-        ' it in the query. The key column is ijDocNo in every listed mode, so @TrnIDNo is matched
-        ' against the document number.
+        ' it in the query. The key column is ijDocNo in every mode, so @TrnIDNo is matched
+        ' against the document number; a mode not listed adds no condition.
         Select Case pVoucherMode
             Case "ENTRY"
                 ' ENTRY only loads vouchers that already have a non-blank passer.
@@ -31,7 +31,7 @@ Partial Public Class trnInvoiceJournal
                 xOrderByField = "ijDocNo" : xLCondition = "ijProject=@SiteCode And (Len(LTrim(RTrim(ijCheckedBy))) > 0 And ijCheckedBy Is Not Null) And (ijPassedBy Is Null Or Len(ijPassedBy) = 0)" & " And "
             Case "APPROVE"
                 ' APPROVE loads passed vouchers whose tax provision is NO, blank or null.
-                xOrderByField = "ijDocNo" : xLCondition = " ijProject=@SiteCode " & " And (ijPassedBy Is Not Null Or Len(ijPassedBy) > 0)" & " And (ijTaxProvision='NO' OR Len(ijTaxProvision)=0 Or ijTaxProvision Is Null )" & " And "
+                xOrderByField = "ijDocNo" : xLCondition = " ijProject=@SiteCode " & " And (ijPassedBy Is Not Null And Len(ijPassedBy) > 0)" & " And (ijTaxProvision='NO' OR Len(ijTaxProvision)=0 Or ijTaxProvision Is Null )" & " And "
             Case "VIEW"
                 xOrderByField = "ijDocNo" : xLCondition = "ijProject=@SiteCode" & " And (Len(LTrim(RTrim(ijPassedBy))) > 0 And ijPassedBy Is Not Null)" & " And "
             Case "VIEWCS"
@@ -164,7 +164,7 @@ Partial Public Class trnInvoiceJournal
             txtijPassedBy.Text = VB.IIf(IsDBNull(sqlDataSet.Tables("mTrn1").Rows(0).Item("dName").ToString()) = True, DBNull.Value, sqlDataSet.Tables("mTrn1").Rows(0).Item("dName").ToString.Trim)
             ' Excise is not part of this total. For example, custom 10 + VAT 18.5 + service 0 +
             ' other 2 gives "30.50". Val reads a blank field as 0.
-            TxtTotalTaxes.Text = String.Format("{0:F2}", (Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text)).ToString)
+            TxtTotalTaxes.Text = String.Format("{0:F2}", Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text))
             ' This is taken from the raw passed amount before the currency formatting below is
             ' applied.
             mTotalOldAmount = Val(txtTotalAmount.Text)

@@ -73,7 +73,7 @@ Partial Public Class trnInvoiceJournal
 
             Case "ENTRY"
                 tempOrder = "ijOrderNo"
-                tempCondition = " ijProject=@SiteCode  And ijCurrencyCode=@CurrencyCode And (ijPassedBy Is Not Null Or Len(ijPassedBy) > 0) And (ijTaxProvision='NO' OR Len(ijTaxProvision)=0 Or ijTaxProvision Is Null ) " + mvoucherCondition
+                tempCondition = " ijProject=@SiteCode  And ijCurrencyCode=@CurrencyCode And (ijPassedBy Is Not Null And Len(ijPassedBy) > 0) And (ijTaxProvision='NO' OR Len(ijTaxProvision)=0 Or ijTaxProvision Is Null ) " + mvoucherCondition
 
             Case "RECEIVE"
                 tempOrder = "ijOrderNo"
@@ -445,6 +445,6 @@ Partial Public Class trnInvoiceJournal
     End Sub
 
     Private Sub ddlijOrderNo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles ddlijOrderNo.LostFocus
-        ddlijOrderNo.BackColor = OutColor
+        ddlijOrderNo.EditorBackColor = OutColor
     End Sub
 End Class

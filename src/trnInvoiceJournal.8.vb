@@ -369,7 +369,7 @@ Partial Public Class trnInvoiceJournal
 
         ' Val reads an empty or non-numeric box as 0. Boxes holding 10, empty, 5.5 and 2 give
         ' 17.50.
-        TxtTotalTaxes.Text = String.Format("{0:F2}", (Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text)).ToString)
+        TxtTotalTaxes.Text = String.Format("{0:F2}", Val(txtijCustomTotal.Text) + Val(txtijVATTotal.Text) + Val(txtijServiceTotal.Text) + Val(txtijOtherTaxTotal.Text))
     End Sub
 
     Private Sub DisplayDednTotals()

@@ -25,6 +25,8 @@ Partial Public Class trnInvoiceJournal
         ' change.
         grdRow = TrueDBGridBody.Bookmark
         If InvRow <> grdRow Then
+            ' A new line that was refused and undone leaves no add pending on the row moved to.
+            mBodyAdd = False
             ' An empty grid has no current row to read from.
             If TrueDBGridBody.RowCount = 0 Then Exit Sub
             ' The values are read only when the third column is captioned "LCode". For any other
@@ -114,7 +116,7 @@ Partial Public Class trnInvoiceJournal
                 TrueDBGridBody.Columns("LCode").Text = TrueDBGridBody.Columns("LCode").Text.ToUpper
                 TrueDBGridBody.Columns("Ledger").Text = TrueDBGridBody.Columns("Ledger").Text.ToUpper
             Case "Ledger"
-                If BodyLCode.Columns(0).Text = "2511" And pSiteCode <> pHeadOffice Then
+                If BodyLedger.Columns(1).Text = "2511" And pSiteCode <> pHeadOffice Then
                     TrueDBGridBody.Columns("LCode").Text = "2911"
                     TrueDBGridBody.Columns("Ledger").Text = "SITE REMITTANCE"
                 End If
@@ -140,7 +142,7 @@ Partial Public Class trnInvoiceJournal
                     BindBodySubLedger(TrueDBGridBody.Columns("LCode").Text, BodyLedger.Columns(2).Text, BodySubLedger)
                 End If
 
-                If BodyLCode.Columns(3).Text = "YES" Then
+                If BodyLedger.Columns(3).Text = "YES" Then
                     TrueDBGridBody.Splits(0).DisplayColumns("DCode").Locked = False
                     TrueDBGridBody.Splits(0).DisplayColumns("DCode").AllowFocus = True
                     TrueDBGridBody.Splits(0).DisplayColumns("Detail").Locked = False
@@ -236,6 +238,7 @@ Partial Public Class trnInvoiceJournal
                 Else
                     TrueDBGridBody.Columns("GSTAmt").Text = 0
                 End If
+                CalculateTotal()
             Case "Quantity"
                 TrueDBGridBody.Columns("Net Amount").Text = Val(TrueDBGridBody.Columns("Amount").Text) - Val(TrueDBGridBody.Columns("Amount").Text) * Val(TrueDBGridBody.Columns("Discount%").Text) / 100
                 If Val(TrueDBGridBody.Columns("GSTRate").Text) > 0 Then

@@ -129,7 +129,8 @@ Public Class GridTests
         Keys(f.TrueDBGridBody, "F4 Down Return Down")
         Keys("F4 Down Return Down")
         Assert.Equal("Entry With These Specification Already Exists In This Voucher", Shown())
-        Keys("Up Up")
+        Assert.Equal(1, Window.Get(Function() f.TrueDBGridBody.RowCount))
+        Keys("Escape Up")
         Tabs(7)
         Keys("BackSpace 8 0 0 Tab")
         Assert.Equal("800", Window.Get(Function() f.TrueDBGridBody.Columns("Amount").FooterText))
@@ -137,9 +138,13 @@ Public Class GridTests
         Assert.Equal(800D, CDec(Rows("Select ijbItemAmount From trnInvoiceJournalBody").Rows(0)(0)))
         Keys("shift+Tab shift+Tab shift+Tab shift+Tab shift+Tab F4 Down Down Return Tab Down Up")
         Assert.Equal("C0001", CStr(Rows("Select ijbDebitCostCode From trnInvoiceJournalBody").Rows(0)(0)))
-        Keys("Delete")
-        Assert.Equal("00000", CStr(Rows("Select DeleteCode From trnInvoiceJournalBody").Rows(0)(0)))
-        Assert.Equal(1, Rows("Select * From trnInvoiceJournalBody").Rows.Count)
+        Keys("Down shift+Tab shift+Tab shift+Tab shift+Tab F4 Down Return Down Up Tab Tab F4 Down Down Return Down")
+        Assert.Equal("Entry With These Specification Already Exists In This Voucher|Entry With These Specification Already Exists In This Voucher", Shown())
+        Keys("Escape")
+        Assert.Equal("9999", Cell("Cost"))
+        Keys("Up Delete")
+        Assert.Equal("00000", CStr(Rows("Select DeleteCode From trnInvoiceJournalBody Where ijbDebitCostCode='C0001'").Rows(0)(0)))
+        Assert.Equal(2, Rows("Select * From trnInvoiceJournalBody").Rows.Count)
     End Sub
 
     ''' <summary>Saves a ledger line 1100 and moves back onto it, so item lines go under it.</summary>

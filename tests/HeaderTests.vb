@@ -140,6 +140,7 @@ Public Class HeaderTests
         Keys("Return")
         Type(f.txtijVATTotal, "18.5")
         Keys("Return")
+        Assert.Equal("118.50", Window.Get(Function() f.TxtTotalTaxes.Text))
         Type(f.txtijServiceTotal, "0")
         Keys("Return")
         Type(f.txtijOtherTaxTotal, "1.25")

@@ -18,6 +18,7 @@ Public Class StartTests
         Exec("Insert Into mstLedger (LedgerACode,LedgerName) Values ('2511','PURCHASES')")
         Exec("Insert Into mstHSNDetail (hsnCode,hsnGSTRate) Values ('9704',12)")
         Exec("Insert Into mstCoinCountry (CoinCountryCode,CoinCountryName) Values ('IN','INDIA')")
+        Exec("Insert Into trnInvoiceJournal (ijOrderNo,ijProject,ijCurrencyCode,ijPassedBy) Values ('PO1','A0007','INR','00000'),('PO2','A0007','INR','')")
         Dim f As SellaTec.trnInvoiceJournal = Window.Start()
         Assert.Equal(" INVOICE JOURNAL MATERIAL MANAGEMENT      (A0007-Sample Traders)", Window.Get(Function() f.Text))
         Assert.Equal(" INVOICE JOURNAL MATERIAL MANAGEMENT ENTRY", Window.Get(Function() f.lblVoucherType.Text))
@@ -29,7 +30,26 @@ Public Class StartTests
         Assert.Equal("9704", Window.Get(Function() Column0(f.BodySTaxStatus.DataSource)))
         Assert.Equal("INDIA", Window.Get(Function() Column0(f.TDDCountryDet.DataSource)))
         Assert.Equal("COIN,STAMP", Window.Get(Function() Column0(f.TDDCoinStamp.DataSource)))
+        Assert.Equal("PO1", Window.Get(Function() Column0(f.ddlInvoiceJurnal.DataSource)))
         Assert.Equal(Today, Window.Get(Function() CDate(f.txtijDate.Value)))
         Assert.Equal("", Shown())
+    End Sub
+
+    <Fact>
+    Public Sub AModeAndUserTypeSetBeforeTheStartAreKept()
+        Try
+            SellaTec.SPL_Module.pUserType = "USER"
+            SellaTec.SPL_Module.pLoginYear = "2009-2010"
+            Dim f As SellaTec.trnInvoiceJournal = Window.Start()
+            Assert.False(Window.Get(Function() f.cmdSave.Visible))
+            SellaTec.SPL_Module.pVoucherMode = "VIEW"
+            f = Window.Start()
+            Assert.Equal(" INVOICE JOURNAL MATERIAL MANAGEMENT VIEW", Window.Get(Function() f.lblVoucherType.Text))
+            Assert.False(Window.Get(Function() f.ddlijType.Enabled))
+        Finally
+            SellaTec.SPL_Module.pUserType = ""
+            SellaTec.SPL_Module.pLoginYear = Nothing
+            SellaTec.SPL_Module.pVoucherMode = ""
+        End Try
     End Sub
 End Class
