@@ -156,7 +156,7 @@ Module SPL_Module
     Public pMailType As String = ""
     Public pTaxFlag As String = ""
     Public pUserAdvance As String = ""
-    Public pStampCoinPurPrice As Integer
+    Public pStampCoinPurPrice As Decimal
     Public pStampCoinQty As Integer
     Public pStampCoinStockQty As Integer
     Public pRepDateView As String = ""
@@ -1161,8 +1161,8 @@ Module SPL_Module
         sqlAdapter.SelectCommand = sqlCommand
         sqlAdapter.Fill(sqlDataSet, "mCoinStamp")
         If sqlDataSet.Tables("mCoinStamp").Rows.Count > 0 Then
-            ' Val returns a Double and the target fields are Integer, so fractional values are
-            ' rounded to a whole number on assignment.
+            ' Val returns a Double. The price keeps its fraction; the quantity fields are Integer,
+            ' so fractional quantities are rounded to a whole number on assignment.
             pStampCoinPurPrice = Val(sqlDataSet.Tables("mCoinStamp").Rows(0)("ItemPurchasePriceINR").ToString)
             pStampCoinStockQty = Val(sqlDataSet.Tables("mCoinStamp").Rows(0)("ItemStockQuantity").ToString)
             pStampCoinQty = Val(sqlDataSet.Tables("mCoinStamp").Rows(0)("BalQty").ToString)
