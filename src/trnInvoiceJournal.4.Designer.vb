@@ -1,4 +1,0 @@
-Partial Class trnInvoiceJournal
-    Inherits System.Windows.Forms.Form
-
-End Class
