@@ -1,4 +1,4 @@
-' J6 ledger lines in the body grid and J7 coin and stamp lines in the item grid, driven through the window.
+' Ledger lines in the body grid and coin and stamp lines in the item grid, driven through the window.
 Public Class GridTests
     Implements IDisposable
 

@@ -1,4 +1,4 @@
-' J2 to J5: the invoice header, driven through the window as a user does.
+' The invoice header, driven through the window as a user does.
 Public Class HeaderTests
     Implements IDisposable
 

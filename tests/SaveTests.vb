@@ -1,4 +1,4 @@
-' J8 Save and J9 Cancel, Refresh and Return, driven through the window.
+' Save, Cancel, Refresh and Return, driven through the window.
 Public Class SaveTests
     Implements IDisposable
 

@@ -1,4 +1,4 @@
-' J1: the program's start opens the Invoice Journal window with its lists bound.
+' The program's start opens the Invoice Journal window with its lists bound.
 Public Class StartTests
     Implements IDisposable
 
