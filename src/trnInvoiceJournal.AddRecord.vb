@@ -4,7 +4,7 @@ Partial Public Class trnInvoiceJournal
     Inherits System.Windows.Forms.Form
 
     Protected Sub AddRecord()
-        Dim X As Double
+        Dim mGrossAmount As Double
         ' Date parameters go through style 103, so their text must be dd/mm/yyyy. Amounts go
         ' through Val, which reads only leading numeric characters with "." as the decimal point
         ' and gives 0 for text that is not numeric. Decimal(18,3) keeps three decimal places.
@@ -139,22 +139,21 @@ Partial Public Class trnInvoiceJournal
         sqlReader = sqlCommand.ExecuteReader
         sqlReader.Close()
 
-        X = 0
         ' Gross is read once here so the proportional split below divides by the same figure.
-        X = Val(CalGrossAmount)
-        X = IIf(X = 0, 1, X)
+        mGrossAmount = Val(CalGrossAmount)
+        mGrossAmount = IIf(mGrossAmount = 0, 1, mGrossAmount)
 
         ' Spreads the invoice total over the body lines in proportion to each line's net amount.
-        ' For example, with X = 1000, a line net of 250 and a total of 1200, the line gets a gross
-        ' of 300. A gross of 0 is replaced by 1, as in the line's own update, so nothing divides
-        ' by zero.
+        ' For example, with mGrossAmount = 1000, a line net of 250 and a total of 1200, the line
+        ' gets a gross of 300. A gross of 0 is replaced by 1, as in the line's own update, so
+        ' nothing divides by zero.
         sqlString = "Update trnInvoiceJournalBody Set " & _
                                "ijbProjectCode=@SiteCode," & _
                                "ijbPartyCode=@PartyCode," & _
                                "ijbItemTotalAmount=Convert(Decimal(18,3)," & _
-                               "'" & X & "')," & _
+                               "'" & mGrossAmount & "')," & _
                                "ijbGrossAmount=Convert(Decimal(18,3)," & _
-                               "((ijbItemNetAmount/" & X & ")*" & Val(txtTotalAmount.Text) & "))," & _
+                               "((ijbItemNetAmount/" & mGrossAmount & ")*" & Val(txtTotalAmount.Text) & "))," & _
                                "ijbpoTotalAmount='" & Val(txtTotalAmount.Text) & "' Where " & _
                                " ijbTrnIDNo=@TrnIDNo And " & _
                                "       Convert(DateTime,ijbTrnIDDate,103)=Convert(DateTime,@TrnIDDate,103) And " & _

@@ -313,7 +313,7 @@ Partial Public Class trnInvoiceJournal
             ' R treats xRateAmt as a percentage of the net footer, rounded to whole units. Net
             ' 1234.50 at rate 18 gives 222.21 and shows 222. N always gives 0. Any other type
             ' takes xRateAmt as a fixed amount, rounded.
-            xTxtBox.Text = Math.Round(Val(xNetAmount) * (CDec(xRateAmt / 100)), 0)
+            xTxtBox.Text = Math.Round(Val(xNetAmount) * (xRateAmt / 100), 0)
         ElseIf xRateType = "N" Then
             xTxtBox.Text = 0
         Else

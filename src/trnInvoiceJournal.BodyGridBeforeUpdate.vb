@@ -6,11 +6,11 @@ Partial Public Class trnInvoiceJournal
     ''' The checks run first, then the key lookup, then the insert or update.
     ''' </summary>
     Private Sub TrueDBGridBody_BeforeUpdate(sender As Object, e As C1.Win.C1TrueDBGrid.CancelEventArgs) Handles TrueDBGridBody.BeforeUpdate
-        Dim ABC As String
+        Dim mijbNo As String
         Dim mNarrStr As String
         Dim mCheckStr As String
 
-        ABC = ""
+        mijbNo = ""
         mNarrStr = ""
         mCheckStr = ""
         xIJNOmodify = ""
@@ -76,12 +76,12 @@ Partial Public Class trnInvoiceJournal
             End If
         End If
 
-        Dim Cal As Decimal = 0
-        Cal = Val(CalGrossAmount())
+        Dim mGrossAmount As Decimal = 0
+        mGrossAmount = Val(CalGrossAmount())
         ' A zero gross total is replaced by 1 so that the share calculation below never divides by
-        ' zero. Cal is stored as ijbItemTotalAmount and is the divisor for each line's share of
-        ' txtTotalAmount.
-        Cal = IIf(Cal = 0, 1, Cal)
+        ' zero. mGrossAmount is stored as ijbItemTotalAmount and is the divisor for each line's
+        ' share of txtTotalAmount.
+        mGrossAmount = IIf(mGrossAmount = 0, 1, mGrossAmount)
 
         ' A blank transaction number is filled here first, because the lookup and the insert both
         ' key on it.
@@ -136,8 +136,8 @@ Partial Public Class trnInvoiceJournal
                     & "ijbItemAmount='" & IIf(IsDBNull(TrueDBGridBody.Columns("Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Amount").Text)) & "'," _
                     & "ijbDiscount='" & IIf(IsDBNull(TrueDBGridBody.Columns("Discount%").Text) = True, 0, Val(TrueDBGridBody.Columns("Discount%").Text)) & "'," _
                     & "ijbItemNetAmount='" & IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) & "'," _
-                    & "ijbItemTotalAmount=Convert(Decimal(18,3),'" & Cal & "')," _
-                    & "ijbGrossAmount=Convert(Decimal(18,3)," & (IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) / Cal) * Val(txtTotalAmount.Text) & ")," _
+                    & "ijbItemTotalAmount=Convert(Decimal(18,3),'" & mGrossAmount & "')," _
+                    & "ijbGrossAmount=Convert(Decimal(18,3)," & (IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) / mGrossAmount) * Val(txtTotalAmount.Text) & ")," _
                     & "ijbItemExtraDescription=@ExtraDescription, " _
                     & "ijbDespatchTo=@HSCode," _
                     & "ijbServiceTaxMRate='" & Val(TrueDBGridBody.Columns("GSTRate").Text) & "'," _
@@ -207,14 +207,14 @@ Partial Public Class trnInvoiceJournal
                  & "Convert(DateTime,@OrderDate,103),@SiteCode," _
                 & "@SiteCode,@PartyCode,"
 
-                ' ijbIndentNo is always stored empty. The gross share is Net Amount / Cal *
-                ' txtTotalAmount, rounded to 2 places. With net 250, Cal 1000 and total 1180, it
-                ' gives 295. ijbpoTotalAmount gets the whole txtTotalAmount.
+                ' ijbIndentNo is always stored empty. The gross share is Net Amount / mGrossAmount
+                ' * txtTotalAmount, rounded to 2 places. With net 250, mGrossAmount 1000 and total
+                ' 1180, it gives 295. ijbpoTotalAmount gets the whole txtTotalAmount.
                 sqlString += "'',@Unit, " _
                 & "" & Val(TrueDBGridBody.Columns("Quantity").Text) & ",'" & Val(TrueDBGridBody.Columns("Rate").Text) & "'," _
                  & "'" & Val(TrueDBGridBody.Columns("Amount").Text) & "','" & Val(TrueDBGridBody.Columns("Discount%").Text) & "'," _
-                  & "'" & Val(TrueDBGridBody.Columns("Net Amount").Text) & "'," & Cal & "," _
-                & "Round(" & Convert.ToDecimal((IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) / Cal) * Val(txtTotalAmount.Text)) & ",2),@ExtraDescription," _
+                  & "'" & Val(TrueDBGridBody.Columns("Net Amount").Text) & "'," & mGrossAmount & "," _
+                & "Round(" & Convert.ToDecimal((IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) / mGrossAmount) * Val(txtTotalAmount.Text)) & ",2),@ExtraDescription," _
                            & "@HSCode,'" & Val(TrueDBGridBody.Columns("GSTRate").Text) & "','" & Val(TrueDBGridBody.Columns("GSTAmt").Text) & "'," _
                            & "'" & Val(txtTotalAmount.Text) & "',@CurrencyCode," _
                  & "@CheckedBy,Convert(DateTime,@CheckedDate,103)," _
@@ -225,8 +225,8 @@ Partial Public Class trnInvoiceJournal
                 sqlCommand = New SqlClient.SqlCommand(sqlString, sqlPrimaryCon)
                 sqlCommand.Parameters.AddWithValue("@TrnIDNo", txtijTrnIDNo.Text)
                 sqlCommand.Parameters.AddWithValue("@TrnIDDate", txtijTrnIDDate.Text)
-                ' ABC is only ever set to "", so ijbNo is always stored empty.
-                sqlCommand.Parameters.AddWithValue("@No", ABC)
+                ' mijbNo is only ever set to "", so ijbNo is always stored empty.
+                sqlCommand.Parameters.AddWithValue("@No", mijbNo)
                 sqlCommand.Parameters.AddWithValue("@Date", txtijDate.Text)
                 sqlCommand.Parameters.AddWithValue("@DocNo", txtijDocNo.Text)
                 sqlCommand.Parameters.AddWithValue("@LCode", TrueDBGridBody.Columns("LCode").Text)
@@ -264,8 +264,8 @@ Partial Public Class trnInvoiceJournal
                  & "ijbItemAmount='" & IIf(IsDBNull(TrueDBGridBody.Columns("Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Amount").Text)) & "'," _
                  & "ijbDiscount='" & IIf(IsDBNull(TrueDBGridBody.Columns("Discount%").Text) = True, 0, Val(TrueDBGridBody.Columns("Discount%").Text)) & "'," _
                  & "ijbItemNetAmount='" & IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) & "'," _
-                    & "ijbItemTotalAmount=Convert(Decimal(18,3),'" & Cal & "')," _
-                   & "ijbGrossAmount=Convert(Decimal(18,3)," & (IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) / Cal) * Val(txtTotalAmount.Text) & ")," _
+                    & "ijbItemTotalAmount=Convert(Decimal(18,3),'" & mGrossAmount & "')," _
+                   & "ijbGrossAmount=Convert(Decimal(18,3)," & (IIf(IsDBNull(TrueDBGridBody.Columns("Net Amount").Text) = True, 0, Val(TrueDBGridBody.Columns("Net Amount").Text)) / mGrossAmount) * Val(txtTotalAmount.Text) & ")," _
                   & "ijbItemExtraDescription=@ExtraDescription," _
                    & "ijbDespatchTo=@HSCode," _
                    & "ijbServiceTaxMRate='" & Val(TrueDBGridBody.Columns("GSTRate").Text) & "'," _
