@@ -155,35 +155,34 @@ Partial Public Class trnInvoiceJournal
 
         Dim mTRNDataTable As DataTable
 
-        Dim ctlr As C1.Win.C1List.C1Combo
-
         If sqlDataSet.Tables("mTrn").Rows.Count > 0 Then
             ' Tables(0) is "mTrn" only because Tables.Clear ran before Fill. Adding another Fill
             ' to sqlDataSet before this line would change what index 0 points to.
             mTRNDataTable = sqlDataSet.Tables(0)
 
-            ctlr = ddlInvoiceJurnal
-            ctlr.ClearItems()
-            ctlr.EditorBackColor = InColor
-            ctlr.AutoCompletion = True
-            ctlr.AutoDropDown = True
+            With ddlInvoiceJurnal
+                .ClearItems()
+                .EditorBackColor = InColor
+                .AutoCompletion = True
+                .AutoDropDown = True
 
-            ctlr.Height = 5000
-            ctlr.DataSource = mTRNDataTable
+                .Height = 5000
+                .DataSource = mTRNDataTable
 
-            ' These nine widths match the nine columns in each SELECT above. Adding or removing a
-            ' column there means updating this list, or a DisplayColumns index goes out of range.
-            ctlr.Splits(0).DisplayColumns(0).Width = 200
-            ctlr.Splits(0).DisplayColumns(1).Width = 100
-            ctlr.Splits(0).DisplayColumns(2).Width = 130
-            ctlr.Splits(0).DisplayColumns(3).Width = 100
-            ctlr.Splits(0).DisplayColumns(4).Width = 100
-            ctlr.Splits(0).DisplayColumns(5).Width = 100
-            ctlr.Splits(0).DisplayColumns(6).Width = 100
-            ctlr.Splits(0).DisplayColumns(7).Width = 100
-            ctlr.Splits(0).DisplayColumns(8).Width = 70
-            ctlr.Refresh()
-            ctlr = Nothing
+                ' These nine widths match the nine columns in each SELECT above. Adding or removing
+                ' a column there means updating this list, or a DisplayColumns index goes out of
+                ' range.
+                .Splits(0).DisplayColumns(0).Width = 200
+                .Splits(0).DisplayColumns(1).Width = 100
+                .Splits(0).DisplayColumns(2).Width = 130
+                .Splits(0).DisplayColumns(3).Width = 100
+                .Splits(0).DisplayColumns(4).Width = 100
+                .Splits(0).DisplayColumns(5).Width = 100
+                .Splits(0).DisplayColumns(6).Width = 100
+                .Splits(0).DisplayColumns(7).Width = 100
+                .Splits(0).DisplayColumns(8).Width = 70
+                .Refresh()
+            End With
             xNoRecords = False
         Else
             ' When no rows come back the combo is not rebound and keeps whatever data source it
